@@ -61,7 +61,7 @@ Public Class AppraisalRep
                 Next
             Else
                 scon = New SqlClient.SqlConnection
-                scon.ConnectionString = "Server=203.0.113.164;UID=admin;PWD=<password>;Database=sovereign"
+                scon.ConnectionString = modGlob.Conn1
                 sqlstr = "select distinct studycentrecode from studycentres"
                 scm = New SqlClient.SqlCommand(sqlstr, scon)
                 scon.Open()

@@ -95,7 +95,7 @@ Public Class AppraisalSheet
                 Next
             Else
                 Dim TestQpSendingConnection As New SqlClient.SqlConnection
-                TestQpSendingConnection.ConnectionString = "Server=203.0.113.20;UID=admin;PWD=<password>;Database=sovereign"
+                TestQpSendingConnection.ConnectionString = modGlob.Conn1
                 Dim SQLstring As String
                 SQLstring = "select distinct studycentrecode from studycentres"
                 Dim TestQpSendingCommand As New SqlCommand(SQLstring, TestQpSendingConnection)
