@@ -308,9 +308,9 @@ Public Class OnlineFeedback
         Dim con1 As New SqlClient.SqlConnection
         Dim cnsp1 As New SqlClient.SqlConnection
         Dim Dset As New DataSet
-        Dim myConnection As New OleDbConnection
+        Dim myConnection As OleDbConnection
         Dim adapter As New OleDbDataAdapter
-        Dim objCommandBuilder1 As New OleDbCommandBuilder
+        Dim objCommandBuilder1 As OleDbCommandBuilder
         Dim objCmd As New OleDbCommand
 
         Dim Eno As String
@@ -354,8 +354,8 @@ Public Class OnlineFeedback
                 End If
             Next
 
-            myConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
-            "Data Source=" & fname & ";Extended Properties=""Excel 8.0;HDR=Yes and IMEX=1"""
+            myConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & _
+            "Data Source=" & fname & ";Extended Properties=""Excel 8.0;HDR=Yes and IMEX=1""")
             myConnection.Open()
 
             Try
