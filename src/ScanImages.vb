@@ -155,10 +155,10 @@ Public Class ScanImages
                         Dim sfile As String = foundFiles
                         Dim SFile1 As Object = sfile
 
-                        ' Each pass strips the text up to and including the first backslash, so
-                        ' C:\scans\a.jpg becomes a.jpg.
-                        While InStr(SFile1, "\") > 0
-                            SFile1 = Replace(SFile1, SFile1.Substring(0, InStr(SFile1, "\")), "", 1, 1)
+                        ' Each pass strips the text up to and including the first path separator
+                        ' ("\" on Windows, "/" under Mono on Linux), so C:\scans\a.jpg becomes a.jpg.
+                        While InStr(SFile1, Path.DirectorySeparatorChar) > 0
+                            SFile1 = Replace(SFile1, SFile1.Substring(0, InStr(SFile1, Path.DirectorySeparatorChar)), "", 1, 1)
                         End While
                         Dim ftpReq As FtpWebRequest = CType(WebRequest.Create("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/" & SFile1), FtpWebRequest)
                         ftpReq.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
