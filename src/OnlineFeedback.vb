@@ -309,9 +309,9 @@ Public Class OnlineFeedback
         Dim cnsp1 As New SqlClient.SqlConnection
         Dim Dset As New DataSet
         Dim myConnection As OleDbConnection
-        Dim adapter As New OleDbDataAdapter
+        Dim adapter As OleDbDataAdapter
         Dim objCommandBuilder1 As OleDbCommandBuilder
-        Dim objCmd As New OleDbCommand
+        Dim objCmd As OleDbCommand
 
         Dim Eno As String
         Dim EnrNo As String
@@ -362,7 +362,7 @@ Public Class OnlineFeedback
 
                 ' Extract the data from the sheet
                 objCmd = New OleDbCommand("Select * from [Sheet1$]", myConnection)
-                adapter.SelectCommand = objCmd
+                adapter = New OleDbDataAdapter(objCmd)
                 Dset.Clear()
                 adapter.Fill(Dset, "Sheet1")
 
