@@ -11,6 +11,6 @@ xvfb-run -a -s "-screen 0 1280x1024x24" mono "$packages/xunit.runner.console/2.9
 total=$(grep -o 'Total: [0-9]*' /tmp/feedback-tests.log | tail -1 | grep -o '[0-9]*')
 failed=$(grep -o 'Failed: [0-9]*' /tmp/feedback-tests.log | tail -1 | grep -o '[0-9]*')
 errors=$(grep -o 'Errors: [0-9]*' /tmp/feedback-tests.log | tail -1 | grep -o '[0-9]*')
-failed=$(( ${failed:-0} + ${errors:-1} ))
-echo "$(( ${total:-0} - failed )) passed, $failed failed"
+if [ -z "$total" ]; then total=1 failed=1; else failed=$(( failed + errors )); fi
+echo "$(( total - failed )) passed, $failed failed"
 [ "$failed" -eq 0 ]

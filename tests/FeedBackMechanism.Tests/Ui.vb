@@ -66,6 +66,19 @@ Friend Module Ui
         End SyncLock
     End Sub
 
+    ''' <summary>Closes every form and ends the forms thread, before the tests' domain is unloaded.</summary>
+    Public Sub [Stop]()
+        If marshal Is Nothing Then Return
+        marshal.Invoke(New MethodInvoker(Sub()
+                                              For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                  f.Dispose()
+                                              Next
+                                              marshal.Dispose()
+                                              Application.ExitThread()
+                                          End Sub))
+        marshal = Nothing
+    End Sub
+
     ''' <summary>The program's default form instances, as its own code reaches them.</summary>
     Public ReadOnly Property Program As Global.FeedBackMechanism.My.MyProject.MyForms
         Get
@@ -144,3 +157,13 @@ Friend Module Db
         Return cmd
     End Function
 End Module
+
+''' <summary>All the tests share the one forms thread, which ends after the last of them.</summary>
+<CollectionDefinition("Forms")>
+Public Class FormsThread
+    Implements ICollectionFixture(Of FormsThread), IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Stop()
+    End Sub
+End Class
