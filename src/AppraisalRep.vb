@@ -19,7 +19,7 @@ Public Class AppraisalRep
             sec1 = Nothing
             subObj1 = Nothing
 
-            rptDocument1.DataSourceConnections.Item(0).SetConnection("203.0.113.188", "TimeTable", "reportuser", "<password>")
+            SetReportConnection(rptDocument1, "AppraisalRep")
 
             ' The filter and viewer source are set only when the report holds at least one
             ' subreport object.

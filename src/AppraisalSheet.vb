@@ -19,11 +19,11 @@ Public Class AppraisalSheet
         If au = 1 Then
             If cmbCC.Text <> "" Then
                 Dim TestQpSendingConnection As New SqlClient.SqlConnection
-                TestQpSendingConnection.ConnectionString = "Server=203.0.113.10;UID=appuser;PWD=<password>;Database=timetable"
+                TestQpSendingConnection.ConnectionString = modGlob.ConnectionStrings("AppraisalSheet").ConnectionString
 
                 ' The connection is set before RefreshReport so each report reads from this server
                 ' rather than the one stored in the report file.
-                Report6.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report6, "AppraisalSheet")
                 ' Doubling each single quote keeps a code containing one inside the quoted
                 ' literal. Dates go in as yyyy-MM-dd between # marks, so the time of day on the
                 ' pickers is dropped and both ends of the range are inclusive. A start date after
@@ -33,7 +33,7 @@ Public Class AppraisalSheet
                 CRViewer1.RefreshReport()
                 CRViewer1.Show()
 
-                Report7.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report7, "AppraisalSheet")
                 ' StartLate > 0 keeps only classes that started late.
                 Report7.RecordSelectionFormula = "{ClassStartLateViewRep.CentCode}= '" & Replace(cmbCC.Text, "'", "''") & "' and {ClassStartLateViewRep.Dates}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {ClassStartLateViewRep.Dates}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "# and {ClassStartLateViewRep.StartLate}>0"
                 CRViewer2.ReportSource = Report7
@@ -41,13 +41,13 @@ Public Class AppraisalSheet
                 CRViewer2.Show()
 
 
-                Report8.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report8, "AppraisalSheet")
                 Report8.RecordSelectionFormula = "{Papers.CentCode}= '" & Replace(cmbCC.Text, "'", "''") & "' and {Papers.DatOfAllot}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {Papers.DatOfAllot}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "# "
                 CRViewer3.ReportSource = Report8
                 CRViewer3.RefreshReport()
                 CRViewer3.Show()
 
-                Report9.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report9, "AppraisalSheet")
                 ' Same Papers table as Report8, but filtered on DatOfAllotV, the evaluation
                 ' allotment date.
                 Report9.RecordSelectionFormula = "{Papers.CentCode}= '" & Replace(cmbCC.Text, "'", "''") & "' and {Papers.DatOfAllotV}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {Papers.DatOfAllotV}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "# "
@@ -55,7 +55,7 @@ Public Class AppraisalSheet
                 CRViewer4.RefreshReport()
                 CRViewer4.Show()
 
-                Report10.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report10, "AppraisalSheet")
                 ' Only the date range filters this report, so it shows copy collections for every
                 ' centre.
                 Report10.RecordSelectionFormula = "{CopyCollections.AllotedOn}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {CopyCollections.AllotedOn}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "# "
@@ -63,7 +63,7 @@ Public Class AppraisalSheet
                 CRViewer5.RefreshReport()
                 CRViewer5.Show()
 
-                Report11.DataSourceConnections().Item(0).SetConnection("203.0.113.10", "TimeTable", "appuser", "<password>")
+                SetReportConnection(Report11, "AppraisalSheet")
                 Report11.RecordSelectionFormula = "{StaffExplain.CentCode}= '" & Replace(cmbCC.Text, "'", "''") & "' and {StaffExplain.dat}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {StaffExplain.dat}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "# "
                 CRViewer6.ReportSource = Report11
                 CRViewer6.RefreshReport()
