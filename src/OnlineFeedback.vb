@@ -31,11 +31,11 @@ Public Class OnlineFeedback
 
     Public Function Encrypt(ByVal plainText As String) As String
 
-        Dim passPhrase As String = "yourPassPhrase"
-        Dim saltValue As String = "mySaltValue"
+        Dim passPhrase As String = modGlob.AppSettings("LinkPassPhrase")
+        Dim saltValue As String = modGlob.AppSettings("LinkSalt")
         Dim hashAlgorithm As String = "SHA1"
         Dim passwordIterations As Integer = 2
-        Dim initVector As String = "@1B2c3D4e5F6g7H8"
+        Dim initVector As String = modGlob.AppSettings("LinkInitVector")
         Dim keySize As Integer = 256
 
 
@@ -229,19 +229,15 @@ Public Class OnlineFeedback
     End Sub
 
 
-    Public Sub SendEMail(ByVal SenderEmailId As String, ByVal SMTPServer As String, _
-                      ByVal ToAddress As String, ByVal Subject As String, ByVal Message As String)
+    Public Function SendEMail(ByVal SenderEmailId As String, ByVal SMTPServer As String, _
+                      ByVal ToAddress As String, ByVal Subject As String, ByVal Message As String) As Boolean
         Try
-            ''For Now
-
-            ToAddress = "feedback.test@institute.example"
-
             Dim mailMessage As New MailMessage(SenderEmailId, ToAddress)
 
             Dim emailClient As New SmtpClient(SMTPServer)
 
             ''Sendgrid Username and Password
-            Dim basicAuthenticationInfo As New System.Net.NetworkCredential("SMTP_USERNAME", "SMTP_PASSWORD")
+            Dim basicAuthenticationInfo As New System.Net.NetworkCredential(modGlob.AppSettings("SmtpUser"), modGlob.AppSettings("SmtpPassword"))
 
             mailMessage.IsBodyHtml = True
             mailMessage.Subject = Subject
@@ -253,11 +249,14 @@ Public Class OnlineFeedback
             emailClient.Send(mailMessage)
 
             MsgBox("Mail has been sent.")
+            Return True
         Catch ex As SmtpException
+            MsgBox("Mail to " & ToAddress & " could not be sent: " & ex.Message)
         Catch exp As Exception
-
+            MsgBox("Mail to " & ToAddress & " could not be sent: " & exp.Message)
         End Try
-    End Sub
+        Return False
+    End Function
 
 
     Public Sub SendSMS(ByVal sname As String, ByVal Mobno As String)
@@ -540,16 +539,13 @@ Public Class OnlineFeedback
 
                                 If chkC.Checked = True And chkF.Checked = True And chkM.Checked = True Then
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
                                         SendSMS(candNm, candmobl)
@@ -567,12 +563,10 @@ Public Class OnlineFeedback
                                 ElseIf chkC.Checked = True And chkF.Checked = True And chkM.Checked = False Then
 
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -587,12 +581,10 @@ Public Class OnlineFeedback
 
                                 ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = True Then
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -606,12 +598,10 @@ Public Class OnlineFeedback
 
                                 ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = True Then
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If fathrmob <> "" And Not IsDBNull(fathrmob) Then
@@ -624,8 +614,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = False Then
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
                                         SendSMS(candNm, candmobl)
@@ -633,8 +622,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = False And chkF.Checked = False And chkM.Checked = True Then
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothrmob <> "" And Not IsDBNull(mothrmob) Then
                                         SendSMS(candNm, mothrmob)
@@ -642,8 +630,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = False Then
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathrmob <> "" And Not IsDBNull(fathrmob) Then
                                         SendSMS(candNm, fathrmob)
@@ -838,16 +825,13 @@ Public Class OnlineFeedback
                                 If chkC.Checked = True And chkF.Checked = True And chkM.Checked = True Then
 
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
                                         SendSMS(candNm, candmobl)
@@ -864,12 +848,10 @@ Public Class OnlineFeedback
                                 ElseIf chkC.Checked = True And chkF.Checked = True And chkM.Checked = False Then
 
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -884,12 +866,10 @@ Public Class OnlineFeedback
 
                                 ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = True Then
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -903,12 +883,10 @@ Public Class OnlineFeedback
 
                                 ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = True Then
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
 
                                     If fathrmob <> "" And Not IsDBNull(fathrmob) Then
@@ -921,8 +899,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = False Then
                                     If candmid <> "" And Not IsDBNull(candmid) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If candmobl <> "" And Not IsDBNull(candmobl) Then
                                         SendSMS(candNm, candmobl)
@@ -930,8 +907,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = False And chkF.Checked = False And chkM.Checked = True Then
                                     If mothml <> "" And Not IsDBNull(mothml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If mothrmob <> "" And Not IsDBNull(mothrmob) Then
                                         SendSMS(candNm, mothrmob)
@@ -939,8 +915,7 @@ Public Class OnlineFeedback
                                     End If
                                 ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = False Then
                                     If fathml <> "" And Not IsDBNull(fathml) Then
-                                        SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                        cnt = cnt + 1
+                                        If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                     End If
                                     If fathrmob <> "" And Not IsDBNull(fathrmob) Then
                                         SendSMS(candNm, fathrmob)
@@ -1103,24 +1078,23 @@ Public Class OnlineFeedback
                                         con1.Close()
                                         FID1 = HttpUtility.UrlEncode(Encrypt(txtFID.Text.Trim))
                                         Ph1 = HttpUtility.UrlEncode(Encrypt(txtPh.Text.Trim))
-                                        BC1 = HttpUtility.UrlEncode(Encrypt(txtBC.Text.Trim))
+                                        BC1 = HttpUtility.UrlEncode(Encrypt(BC.Trim))
                                         EnrolNo1 = HttpUtility.UrlEncode(Encrypt(EnrNo.Trim))
+                                        PassCode1 = HttpUtility.UrlEncode(Encrypt(passCode))
+                                        Type1 = HttpUtility.UrlEncode(Encrypt(type.Trim))
                                         Dim mailBody As String
                                         mailBody = "<html><body><p style='color: Green; font-size:18px;align:center'><b>Dear  " + candNm + "</b></p> <font face='verdana'>" + _
-                                    "" + txtMail.Text + " <br> Please &nbsp;  <a href='http://www.institute.example/OnlineFeedBack/" + cmbTemp.Text + ".aspx?Ph=" + Ph1 + "&FID=" + FID1 + "&BC=" + BC1 + "&ENo=" + EnrolNo1 + "'>Click Here</a> and help us to upgrade our services. <br><br><br> <b>Best wishes, <br> TEAM SOLRENOR</b>.</font></body></html>"
+                                    "" + txtMail.Text + " <br> Please &nbsp;  <a href='http://www.institute.example/OnlineFeedBack/" + cmbTemp.Text + ".aspx?Ph=" + Ph1 + "&FID=" + FID1 + "&BC=" + BC1 + "&ENo=" + EnrolNo1 + "&PC=" + PassCode1 + "&Type=" + Type1 + "'>Click Here</a> and help us to upgrade our services. <br><br><br> <b>Best wishes, <br> TEAM SOLRENOR</b>.</font></body></html>"
 
                                         If chkC.Checked = True And chkF.Checked = True And chkM.Checked = True Then
                                             If candmid <> "" And Not IsDBNull(candmid) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If fathml <> "" And Not IsDBNull(fathml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If mothml <> "" And Not IsDBNull(mothml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If candmobl <> "" And Not IsDBNull(candmobl) Then
                                                 SendSMS(candNm, candmobl)
@@ -1137,12 +1111,10 @@ Public Class OnlineFeedback
                                         ElseIf chkC.Checked = True And chkF.Checked = True And chkM.Checked = False Then
 
                                             If candmid <> "" And Not IsDBNull(candmid) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If fathml <> "" And Not IsDBNull(fathml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
 
                                             If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -1157,12 +1129,10 @@ Public Class OnlineFeedback
 
                                         ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = True Then
                                             If candmid <> "" And Not IsDBNull(candmid) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If mothml <> "" And Not IsDBNull(mothml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
 
                                             If candmobl <> "" And Not IsDBNull(candmobl) Then
@@ -1176,12 +1146,10 @@ Public Class OnlineFeedback
 
                                         ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = True Then
                                             If fathml <> "" And Not IsDBNull(fathml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If mothml <> "" And Not IsDBNull(mothml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
 
                                             If fathrmob <> "" And Not IsDBNull(fathrmob) Then
@@ -1194,8 +1162,7 @@ Public Class OnlineFeedback
                                             End If
                                         ElseIf chkC.Checked = True And chkF.Checked = False And chkM.Checked = False Then
                                             If candmid <> "" And Not IsDBNull(candmid) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", candmid, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If candmobl <> "" And Not IsDBNull(candmobl) Then
                                                 SendSMS(candNm, candmobl)
@@ -1203,8 +1170,7 @@ Public Class OnlineFeedback
                                             End If
                                         ElseIf chkC.Checked = False And chkF.Checked = False And chkM.Checked = True Then
                                             If mothml <> "" And Not IsDBNull(mothml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", mothml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If mothrmob <> "" And Not IsDBNull(mothrmob) Then
                                                 SendSMS(candNm, mothrmob)
@@ -1212,8 +1178,7 @@ Public Class OnlineFeedback
                                             End If
                                         ElseIf chkC.Checked = False And chkF.Checked = True And chkM.Checked = False Then
                                             If fathml <> "" And Not IsDBNull(fathml) Then
-                                                SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody)
-                                                cnt = cnt + 1
+                                                If SendEMail("donotreply@institute.example", "SMTP.sendgrid.net", fathml, "Online FeedBack - " + Now, mailBody) Then cnt = cnt + 1
                                             End If
                                             If fathrmob <> "" And Not IsDBNull(fathrmob) Then
                                                 SendSMS(candNm, fathrmob)

@@ -4,13 +4,13 @@ Public Class OnlineFeedbackTests
     Private Const MailBox = "/var/tmp/feedback/mail/new"
 
     ''' <summary>A student of a new batch at a new centre, with a template; gives centre, batch, Eno.</summary>
-    Private Function Student(ByVal name As String) As String()
+    Private Function Student(ByVal name As String, Optional ByVal mail As String = "cand@example.org") As String()
         Dim cc = NewId("C"), bc = NewId("B"), eno = NewId("E"), sid = NewId("S")
         Db.Exec("insert into TemplateQ(TempName) values ('FBTemplate')")
         Db.Exec("insert into BatchDetails(CentCode, BatchCode) values (@p0, @p1)", cc, bc)
         Db.Exec("insert into BatchAssociation(cstudy, BatchCode, Eno, EndDate) values (@p0, @p1, @p2, null)", cc, bc, eno)
         Db.Exec("insert into enrollments(enrollmentno, sid) values (@p0, @p1)", eno, sid)
-        Db.Exec("insert into studentid(studid, CandidateName, candidatemailid, fathermail, candidatemobile) values (@p0, @p1, 'cand@example.org', 'father@example.org', '9800000000')", sid, name)
+        Db.Exec("insert into studentid(studid, CandidateName, candidatemailid, fathermail, candidatemobile) values (@p0, @p1, @p2, 'father@example.org', '9800000000')", sid, name, mail)
         Return {cc, bc, eno}
     End Function
 
@@ -71,7 +71,7 @@ Public Class OnlineFeedbackTests
         Ui.Run(Sub()
                    Dim name = NewId("Asha")
                    Dim s = Student(name)
-                   Dim form = Search(s(0), "FULL BATCH/BATCHES", s(1))
+                   Dim form = Search(s(0), "FULL BATCH/BATCHES", s(1).Substring(0, 3))
                    form.chkLst1.SetItemChecked(0, True)
                    form.cmbTemp.Text = "FBTemplate"
                    form.txtPh.Text = "3"
@@ -81,9 +81,11 @@ Public Class OnlineFeedbackTests
                    Assert.Equal({"Mail has been sent.", "1 mail(s) AND 1 SMS(s) have successfully been sent."}, Messages)
                    Assert.Equal({New Object() {s(1), "3", "F1", s(0), "No"}}, Db.Rows("select BatchCode, Phase, F1, CentCode, AlreadySubmit from FbValidat where ENo=@p0", s(2)))
                    Assert.Equal({New Object() {s(0), "FeedBackTemplate", "FBTemplate", "3", "F1"}}, Db.Rows("select CentCode, Circular, filepath, Phase, FID from Circular where BatchCode=@p0", s(1)))
+                   Dim passCode = Db.Rows("select PassCode from FbValidat where ENo=@p0", s(2)).Single()(0)
                    Dim mail = MailTo(name)
-                   Assert.Contains("To: feedback.test@institute.example", mail)
-                   Assert.Contains("http://www.institute.example/OnlineFeedBack/FBTemplate.aspx?Ph=" & HttpUtility.UrlEncode(form.Encrypt("3")) & "&FID=" & HttpUtility.UrlEncode(form.Encrypt("F1")) & "&BC=" & HttpUtility.UrlEncode(form.Encrypt(s(1))) & "&ENo=" & HttpUtility.UrlEncode(form.Encrypt(s(2))), mail)
+                   Assert.Contains("To: cand@example.org", mail)
+                   Assert.Contains("http://www.institute.example/OnlineFeedBack/FBTemplate.aspx?Ph=" & HttpUtility.UrlEncode(form.Encrypt("3")) & "&FID=" & HttpUtility.UrlEncode(form.Encrypt("F1")) & "&BC=" & HttpUtility.UrlEncode(form.Encrypt(s(1))) & "&ENo=" & HttpUtility.UrlEncode(form.Encrypt(s(2))) &
+                                   "&PC=" & HttpUtility.UrlEncode(form.Encrypt(passCode)) & "&Type=" & HttpUtility.UrlEncode(form.Encrypt("Circular")) & "'", mail)
                End Sub)
     End Sub
 
@@ -103,6 +105,22 @@ Public Class OnlineFeedbackTests
                    Dim passCode = Db.Rows("select PassCode from FbValidat where ENo=@p0", s(2)).Single()(0)
                    Assert.Equal({New Object() {s(0), "FeedBackTemplateEno", CStr(passCode)}}, Db.Rows("select CentCode, Circular, PassCode from Circular where BatchCode=@p0", s(2)))
                    Assert.Contains("&PC=" & HttpUtility.UrlEncode(form.Encrypt(passCode)), MailTo(name))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SendCountsOnlyTheMailsThatWentOut()
+        Ui.Run(Sub()
+                   Dim s = Student(NewId("Dev"), "no address")
+                   Dim form = Search(s(0), "SET OF STUDENTS", s(1))
+                   form.chkLst1.SetItemChecked(0, True)
+                   form.cmbTemp.Text = "FBTemplate"
+                   form.txtPh.Text = "1"
+                   form.txtFID.Text = "F2"
+                   form.chkC.Checked = True
+                   form.cmdSend.PerformClick()
+                   Assert.StartsWith("Mail to no address could not be sent: ", Messages(0))
+                   Assert.Equal({"0 mail(s) AND 1 SMS(s) have successfully been sent."}, Messages.Skip(1))
                End Sub)
     End Sub
 
