@@ -78,11 +78,11 @@ Public Class ScanImages
             Dim ftpRequest As FtpWebRequest = Nothing
             Dim ftpStream As Stream = Nothing
             ' NLST on the directory is used as an existence probe. A 550 reply
-            ' (ActionNotTakenFileUnavailable) leads to MakeDirectory, and any other failure is
-            ' passed over.
+            ' (ActionNotTakenFileUnavailable) leads to MakeDirectory, and any other failure, with a
+            ' reply or without one (no connection), is passed over.
             Dim sDirectoryAddress As String = "ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/"
             Dim serverRequest1 As Object = CType(WebRequest.Create(sDirectoryAddress), FtpWebRequest)
-            serverRequest1.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+            serverRequest1.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
             serverRequest1.Method = "NLST"
             Try
                 Using serverResponse1 As FtpWebResponse = serverRequest1.GetResponse()
@@ -90,14 +90,14 @@ Public Class ScanImages
             Catch WebEx As WebException
                 Dim response As FtpWebResponse = DirectCast(WebEx.Response, FtpWebResponse)
 
-                If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+                If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                     Try
                         ' The centre folder must exist before the batch folder can be created
                         ' inside it, so this step runs first.
                         ftpRequest = CType(WebRequest.Create(New Uri("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text)), FtpWebRequest)
                         ftpRequest.Method = WebRequestMethods.Ftp.MakeDirectory
                         ftpRequest.UseBinary = True
-                        ftpRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                        ftpRequest.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
                         Dim ftpResponse As FtpWebResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
                         ftpStream = ftpResponse.GetResponseStream
                         ftpStream.Close()
@@ -116,7 +116,7 @@ Public Class ScanImages
             ' and phase 2 give .../101/B7_2/.
             Dim sDirectoryAddress1 As String = "ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/"
             Dim serverRequest As Object = CType(WebRequest.Create(sDirectoryAddress1), FtpWebRequest)
-            serverRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+            serverRequest.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
             serverRequest.Method = "NLST"
             Try
                 Using serverResponse As FtpWebResponse = serverRequest.GetResponse()
@@ -124,12 +124,12 @@ Public Class ScanImages
             Catch WebEx As WebException
                 Dim response1 As FtpWebResponse = DirectCast(WebEx.Response, FtpWebResponse)
 
-                If response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+                If response1 IsNot Nothing AndAlso response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                     Try
                         ftpRequest1 = CType(WebRequest.Create(New Uri("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text)), FtpWebRequest)
                         ftpRequest1.Method = WebRequestMethods.Ftp.MakeDirectory
                         ftpRequest1.UseBinary = True
-                        ftpRequest1.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                        ftpRequest1.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
                         Dim ftpResponse As FtpWebResponse = CType(ftpRequest1.GetResponse(), FtpWebResponse)
                         ftpStream1 = ftpResponse.GetResponseStream
                         ftpStream1.Close()
@@ -161,7 +161,7 @@ Public Class ScanImages
                             SFile1 = Replace(SFile1, SFile1.Substring(0, InStr(SFile1, Path.DirectorySeparatorChar)), "", 1, 1)
                         End While
                         Dim ftpReq As FtpWebRequest = CType(WebRequest.Create("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/" & SFile1), FtpWebRequest)
-                        ftpReq.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                        ftpReq.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
                         ftpReq.Method = WebRequestMethods.Ftp.UploadFile
                         ' The whole file is held in memory before sending.
                         Dim bytes() As Byte = System.IO.File.ReadAllBytes(foundFiles)
