@@ -244,7 +244,7 @@ Public Class AppraisalReportRevised
     End Sub
     ''' <summary>
     ''' The three Fill procedures have the server rebuild the tables the report reads. Exceptions
-    ''' are caught and dropped, and the connection is closed either way.
+    ''' are caught and shown, and the connection is closed either way.
     ''' </summary>
     Private Sub FillFacultyRewardJTable(ByVal CentCod, ByVal FacID)
         Dim cmd As New SqlCommand
@@ -260,7 +260,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             con.Close()
             cmd.Dispose()
@@ -285,7 +285,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             con.Close()
             cmd.Dispose()
@@ -310,7 +310,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             con.Close()
             cmd.Dispose()
@@ -358,7 +358,7 @@ Public Class AppraisalReportRevised
         report.Load(rpath)
 
 
-        report.DataSourceConnections.Item(0).SetConnection("reports-db.example", "ReportsDb", "<db-user>", "<db-password>")
+        SetReportConnection(report, "AppraisalReportRevised")
 
         report.ParameterFields.Item("@SD").AllowCustomValues = True
         report.ParameterFields.Item("@SD").CurrentValues.Clear()
@@ -377,7 +377,7 @@ Public Class AppraisalReportRevised
 
         Report14.Refresh()
 
-        Report14.DataSourceConnections.Item(0).SetConnection("reports-db.example", "ReportsDb", "<db-user>", "<db-password>")
+        SetReportConnection(Report14, "AppraisalReportRevised")
         Report14.ParameterFields.Item("@SD").AllowCustomValues = True
         Report14.ParameterFields.Item("@SD").CurrentValues.Clear()
         Report14.ParameterFields.Item("@SD").CurrentValues.AddValue(Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd"))
@@ -407,6 +407,7 @@ Public Class AppraisalReportRevised
         ' GeneratePDFReportNew.
         paramField = params("SD")
         currentVals = paramField.CurrentValues
+        currentVals.Clear()
 
         discreteParam = New CrystalDecisions.Shared.ParameterDiscreteValue
         discreteParam.Value = Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd")
@@ -415,6 +416,7 @@ Public Class AppraisalReportRevised
 
         paramField = params("ED")
         currentVals = paramField.CurrentValues
+        currentVals.Clear()
 
         discreteParam = New CrystalDecisions.Shared.ParameterDiscreteValue
         discreteParam.Value = Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd")
@@ -423,7 +425,7 @@ Public Class AppraisalReportRevised
 
 
         CrystalReportViewer1.ReportSource = Report14
-        Report14.DataSourceConnections.Item(0).SetConnection("reports-db.example", "ReportsDb", "<db-user>", "<db-password>")
+        SetReportConnection(Report14, "AppraisalReportRevised")
 
         ' Rows are kept when the date falls between date(SD) and date(ED) inclusive and FID equals
         ' FacID exactly. CentCode uses LIKE with * on both sides, so any code containing CentCod
@@ -466,7 +468,7 @@ Public Class AppraisalReportRevised
                             FacID = Mid(txtFID.SelectedItems(j), 1, txtFID.SelectedItems(j).ToString.IndexOf("-"))
                             CentCod = Mid(txtFID.SelectedItems(j), txtFID.SelectedItems(j).ToString.IndexOf("-") + 2, txtFID.SelectedItems(j).ToString.Length)
                             ' These must run before GeneratePDFReport, because the report reads
-                            ' the tables they fill. Their errors never reach here, so a failure
+                            ' the tables they fill. Each shows its own error, and a failure
                             ' leaves the earlier contents in place.
                             FillFBAppraisalRepTable(CentCod, FacID)
                             FillFacultyRewardJTable(CentCod, FacID)
@@ -491,10 +493,13 @@ Public Class AppraisalReportRevised
 
 
     ''' <summary>
-    ''' Proceed must have run first so that CentC holds a centre code. Parameters are built before
-    ''' the Try, so a Nothing CentC is not caught by it.
+    ''' Proceed must have run first so that CentC holds a centre code; until then it asks for one.
     ''' </summary>
     Private Sub cmdRefresh_Click(sender As Object, e As EventArgs) Handles cmdRefresh.Click
+        If CentC Is Nothing Then
+            MsgBox("Please select one centre code and Proceed.")
+            Return
+        End If
 
         Dim cmd As New SqlCommand
         Dim con As New SqlConnection

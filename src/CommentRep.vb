@@ -197,7 +197,7 @@ Public Class CommentRep
                 ProgressBar1.Maximum = n
                 ProgressBar1.Visible = True
                 ProgressBar1.Step = 1
-                rptDoc.DataSourceConnections.Item(0).SetConnection("reportserver.example", "FeedbackReports", "<db-user>", "<db-password>")
+                SetReportConnection(rptDoc, "CommentRep")
                 For Each obj In rptDoc.ReportDefinition.ReportObjects
                     If obj.Kind = ReportObjectKind.SubreportObject Then
                         ' The main report is filtered on FBCOMMENTENTRY and each subreport on
@@ -226,14 +226,14 @@ Public Class CommentRep
                 Dim pdfPath As Object = fn & cmbFID.Text.ToString & "_" & cmbBC.Text.ToString & ".pdf"
                 diskOpts.DiskFileName = pdfPath
 
-                Dim def As ExportOptions = subrptDoc.ExportOptions
+                Dim def As ExportOptions = rptDoc.ExportOptions
                 With def
                     .ExportDestinationType = ExportDestinationType.DiskFile
                     .ExportFormatType = ExportFormatType.PortableDocFormat
                     .DestinationOptions = diskOpts
                     .FormatOptions = pdfFormatOpts
                 End With
-                subrptDoc.Export()
+                rptDoc.Export()
 
 
                 ' Starting a process on the PDF path opens it in whatever program Windows

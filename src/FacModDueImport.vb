@@ -71,6 +71,13 @@ Public Class FacModDueImport
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         teaper = 0
         reaper = 0
+        For Each limit As TextBox In {txtTeaFB, txtReaFB}
+            If limit.Text <> "" And Not Decimal.TryParse(limit.Text, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+                MsgBox("Please enter a number as the FB limit.")
+                limit.Focus()
+                Return
+            End If
+        Next
         ' The picker values go into hidden text boxes as current-culture strings, and
         ' Convert.ToDateTime parses them back later. Both steps must use the same culture.
         txtSD.Text = Date1.Value
@@ -129,9 +136,9 @@ Public Class FacModDueImport
                 CrystalReportViewer1.Refresh()
 
                 ' Only the first data source connection of the report is redirected.
-                report15.DataSourceConnections.Item(0).SetConnection("dbserver.example", "FeedbackDb", "<db-user>", "<db-password>")
-                ' A blank limit box means no limit. A box holding only spaces counts as filled and
-                ' goes to FormulaNumber, which then throws.
+                SetReportConnection(report15, "FacModDueImport")
+                ' A blank limit box means no limit. A filled box holds a number: the click checked
+                ' that first.
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
                     ' "yyyy,MM,dd" produces Crystal date arguments, so 23-Aug-2012 becomes
                     ' date(2012,08,23). Both ends of the range are inclusive, and the time of day
@@ -155,11 +162,11 @@ Public Class FacModDueImport
                 ' Reached when no faculty is selected. This branch filters on FBDate instead of
                 ' DatofImport.
                 PBox1.Visible = True
-                ' With no selected faculty this loop adds nothing, so FT and CT keep whatever an
-                ' earlier run left in them.
-                For j = 0 To txtFID.SelectedItems.Count - 1
-                    FIDTmp = FormulaText(Mid(txtFID.SelectedItems(j), 1, txtFID.SelectedItems(j).ToString.IndexOf("-")))
-                    CCTmp = FormulaText(Mid(txtFID.SelectedItems(j), txtFID.SelectedItems(j).ToString.IndexOf("-") + 2, txtFID.SelectedItems(j).ToString.Length))
+                ' With no selected faculty, every faculty that Proceed listed for the chosen
+                ' centres is taken.
+                For j = 0 To txtFID.Items.Count - 1
+                    FIDTmp = FormulaText(Mid(txtFID.Items(j), 1, txtFID.Items(j).ToString.IndexOf("-")))
+                    CCTmp = FormulaText(Mid(txtFID.Items(j), txtFID.Items(j).ToString.IndexOf("-") + 2, txtFID.Items(j).ToString.Length))
 
                     If j = 0 Then
                         FT = "{facmodduefinal.FID}='" & FIDTmp & "'"
@@ -167,7 +174,7 @@ Public Class FacModDueImport
 
                     Else
                         ' FIDs and centres are ORed in separate lists, then the two lists are
-                        ' ANDed. Any selected FID therefore matches with any selected centre, not
+                        ' ANDed. Any listed FID therefore matches with any listed centre, not
                         ' only its own pair.
                         FT = FT & " OR {facmodduefinal.FID}='" & FIDTmp & "'"
                         CT = CT & " OR {facmodduefinal.CentCode}='" & CCTmp & "'"
@@ -176,7 +183,7 @@ Public Class FacModDueImport
                 Next j
                 txtSD.Text = Date1.Value
                 txtED.Text = Date2.Value
-                report15.DataSourceConnections.Item(0).SetConnection("dbserver.example", "FeedbackDb", "<db-user>", "<db-password>")
+                SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
                     report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + ")")))))))))
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
@@ -218,7 +225,7 @@ Public Class FacModDueImport
                 txtSD.Text = Date1.Value
                 txtED.Text = Date2.Value
                 CrystalReportViewer1.Refresh()
-                report15.DataSourceConnections.Item(0).SetConnection("dbserver.example", "FeedbackDb", "<db-user>", "<db-password>")
+                SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
                     report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + ") ")))))))
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
@@ -239,7 +246,7 @@ Public Class FacModDueImport
                 PBox1.Visible = True
                 txtSD.Text = Date1.Value
                 txtED.Text = Date2.Value
-                report15.DataSourceConnections.Item(0).SetConnection("dbserver.example", "FeedbackDb", "<db-user>", "<db-password>")
+                SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
                     report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + ")")))))))))
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then

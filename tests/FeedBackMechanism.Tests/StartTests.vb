@@ -47,6 +47,16 @@ Public Class StartTests
                End Sub)
     End Sub
 
+    ''' <summary>The logins and the link key are App.config's: the built program holds none of them.</summary>
+    <Fact>
+    Public Sub TheProgramHoldsNoLoginOrLinkKey()
+        Dim latin1 = Text.Encoding.GetEncoding(28591)
+        Dim program = latin1.GetString(File.ReadAllBytes(GetType(Mainfrm).Assembly.Location))
+        For Each secret In {"reportuser", "appuser", "<password>", "<db-password>", "<ftp-password>", "SMTP_PASSWORD", "yourPassPhrase"}
+            Assert.DoesNotContain(latin1.GetString(Text.Encoding.Unicode.GetBytes(secret)), program)
+        Next
+    End Sub
+
     ''' <summary>CentreChecking, as the screens run it before they act (here Appraisal Sheet).</summary>
     <Theory>
     <InlineData("C1, C2", " C2 ", True)>
