@@ -228,7 +228,7 @@ Module DatabaseHelper
     End Sub
 
     ''' <summary>
-    ''' Failures are swallowed without any message, so callers have to check dsMaster50 for table tn
+    ''' Failures are shown in a message, and callers have to check dsMaster50 for table tn
     ''' themselves.
     ''' </summary>
     Sub tempsql50(ByVal sqlst, ByVal tn)
@@ -241,11 +241,11 @@ Module DatabaseHelper
             daMaster50.Fill(dsMaster50, tn)
             DisconnectMasterDatabase50()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
-    ''' Failures are swallowed without any message, so callers have to check dsMaster51 for table tn
+    ''' Failures are shown in a message, and callers have to check dsMaster51 for table tn
     ''' themselves.
     ''' </summary>
     Sub tempsql51(ByVal sqlst, ByVal tn)
@@ -258,11 +258,11 @@ Module DatabaseHelper
             daMaster51.Fill(dsMaster51, tn)
             DisconnectMasterDatabase51()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
-    ''' Failures are swallowed without any message. This shares dsMaster2 with tempsql, so each call
+    ''' Failures are shown in a message. This shares dsMaster2 with tempsql, so each call
     ''' overwrites the other's results.
     ''' </summary>
     Sub tempsql1(ByVal sqlst, ByVal tn)
@@ -272,9 +272,9 @@ Module DatabaseHelper
             dsMaster2.Clear()
             dsMaster2.Reset()
             daMaster2.Fill(dsMaster2, tn)
-            DisconnectMaster1Database()
+            DisconnectMaster2Database()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub tempsql(ByVal sqlst, ByVal tn)
