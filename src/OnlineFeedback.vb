@@ -640,6 +640,9 @@ Public Class OnlineFeedback
 
                             Else
                                 MsgBox("Please select atleast any one (Candidate/Father/Mother)", MsgBoxStyle.OkOnly)
+                                mspsecon.Close()
+                                cnsp.Close()
+                                sqcon.Close()
                                 Exit Sub
                             End If
 
@@ -925,6 +928,8 @@ Public Class OnlineFeedback
 
                             Else
                                 MsgBox("Please select atleast any one (Candidate/Father/Mother)", MsgBoxStyle.OkOnly)
+                                mspsecon.Close()
+                                cnsp.Close()
                                 Exit Sub
                             End If
 
@@ -1188,6 +1193,9 @@ Public Class OnlineFeedback
 
                                     Else
                                         MsgBox("Please select atleast any one (Candidate/Father/Mother)", MsgBoxStyle.OkOnly)
+                                        candncnsp.Close()
+                                        mspsecon.Close()
+                                        cnsp.Close()
                                         Exit Sub
                                     End If
 
