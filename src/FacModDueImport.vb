@@ -60,7 +60,7 @@ Public Class FacModDueImport
     Dim FIDTmp As String
     Dim FT As String
     ''' <summary>
-    ''' FinalT, FT and CT are fields because Button1_Click builds them and ViewFacMoodDue reads them
+    ''' FinalT, FT and CT are fields because Button1_Click builds them and ViewFacModDue reads them
     ''' again.
     ''' </summary>
     Dim FinalStr As String
@@ -143,21 +143,20 @@ Public Class FacModDueImport
                     ' "yyyy,MM,dd" produces Crystal date arguments, so 23-Aug-2012 becomes
                     ' date(2012,08,23). Both ends of the range are inclusive, and the time of day
                     ' is dropped.
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + ") ")))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") "
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
                     ' The limit is inclusive: a TeaPer equal to the entered value is kept.
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + "")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text)
                 ElseIf txtTeaFB.Text = "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.ReaPer}<=" + (FormulaNumber(txtReaFB.Text) + "")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + (" AND {facmodduefinal.ReaPer}<=" _
-                                                                                                                                                                                                                                                                                                        + (FormulaNumber(txtReaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text) + " AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 End If
                 CrystalReportViewer1.ReportSource = report15
                 CrystalReportViewer1.RefreshReport()
-                ' ViewFacMoodDue rebuilds the same formula from FinalT, or from FT and CT, and
+                ' ViewFacModDue rebuilds the same formula from FinalT, or from FT and CT, and
                 ' then swaps the busy picture for the viewer.
-                ViewFacMoodDue()
+                ViewFacModDue()
             Else
                 ' Reached when no faculty is selected. This branch filters on FBDate instead of
                 ' DatofImport.
@@ -185,18 +184,17 @@ Public Class FacModDueImport
                 txtED.Text = Date2.Value
                 SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + ")")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ")"
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text)
                 ElseIf txtTeaFB.Text = "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.ReaPer}<=" + (FormulaNumber(txtReaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + (" AND {facmodduefinal.ReaPer}<=" _
-                                                                                                                                                                                                                                                                                                                            + (FormulaNumber(txtReaFB.Text) + "")))))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text) + " AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 End If
                 CrystalReportViewer1.ReportSource = report15
                 CrystalReportViewer1.RefreshReport()
-                ViewFacMoodDue()
+                ViewFacModDue()
             End If
 
         Else
@@ -209,7 +207,7 @@ Public Class FacModDueImport
     ''' Reapplies the selection formula and shows the viewer. It relies on Button1_Click having
     ''' built FinalT, FT and CT first.
     ''' </summary>
-    Private Sub ViewFacMoodDue()
+    Private Sub ViewFacModDue()
 
         teaper = 0
         reaper = 0
@@ -227,14 +225,13 @@ Public Class FacModDueImport
                 CrystalReportViewer1.Refresh()
                 SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + ") ")))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") "
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + "")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text)
                 ElseIf txtTeaFB.Text = "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.ReaPer}<=" + (FormulaNumber(txtReaFB.Text) + "")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.DatofImport}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.DatofImport}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FinalT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + (" AND {facmodduefinal.ReaPer}<=" _
-                                                                                                                                                                                                                                                                                           + (FormulaNumber(txtReaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.DatofImport}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.DatofImport}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FinalT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text) + " AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 End If
                 report15.Refresh()
                 CrystalReportViewer1.ReportSource = report15
@@ -248,14 +245,13 @@ Public Class FacModDueImport
                 txtED.Text = Date2.Value
                 SetReportConnection(report15, "FacModDueImport")
                 If txtTeaFB.Text = "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + ")")))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ")"
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text = "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text)
                 ElseIf txtTeaFB.Text = "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.ReaPer}<=" + (FormulaNumber(txtReaFB.Text) + "")))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 ElseIf txtTeaFB.Text <> "" And txtReaFB.Text <> "" Then
-                    report15.RecordSelectionFormula = ("({facmodduefinal.FBDate}>=date(" + (Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + (") and {facmodduefinal.FBDate}<= date(" + ((Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + (")) and (" + (FT + (") AND (" + (CT + (") AND {facmodduefinal.TeaPer}<=" + (FormulaNumber(txtTeaFB.Text) + (" AND {facmodduefinal.ReaPer}<=" _
-                                                                                                                                                                                                                                                                                                            + (FormulaNumber(txtReaFB.Text) + "")))))))))))))
+                    report15.RecordSelectionFormula = "({facmodduefinal.FBDate}>=date(" + Convert.ToDateTime(txtSD.Text).ToString("yyyy,MM,dd") + ") and {facmodduefinal.FBDate}<= date(" + Convert.ToDateTime(txtED.Text).ToString("yyyy,MM,dd") + ")) and (" + FT + ") AND (" + CT + ") AND {facmodduefinal.TeaPer}<=" + FormulaNumber(txtTeaFB.Text) + " AND {facmodduefinal.ReaPer}<=" + FormulaNumber(txtReaFB.Text)
                 End If
                 CrystalReportViewer1.ReportSource = report15
                 CrystalReportViewer1.RefreshReport()
@@ -427,13 +423,13 @@ Public Class FacModDueImport
         hideRep()
         If chkAll.Checked = True Then 'if its true then
 
-            For z0 As Integer = 0 To cmbCC.Items.Count() - 1
-                cmbCC.SetSelected(z0, True)
+            For i As Integer = 0 To cmbCC.Items.Count() - 1
+                cmbCC.SetSelected(i, True)
             Next
         Else
             ' Unchecking clears every selection, including ones made by hand.
-            For z0 As Integer = 0 To cmbCC.Items.Count() - 1
-                cmbCC.SetSelected(z0, False)
+            For i As Integer = 0 To cmbCC.Items.Count() - 1
+                cmbCC.SetSelected(i, False)
             Next
 
         End If
@@ -443,13 +439,13 @@ Public Class FacModDueImport
         hideRep()
         If CheckBox1.Checked = True Then 'if its true then
 
-            For z0 As Integer = 0 To txtFID.Items.Count() - 1
-                txtFID.SetSelected(z0, True)
+            For i As Integer = 0 To txtFID.Items.Count() - 1
+                txtFID.SetSelected(i, True)
             Next
         Else
             ' Unchecking clears every faculty selection, including ones made by hand.
-            For z0 As Integer = 0 To txtFID.Items.Count() - 1
-                txtFID.SetSelected(z0, False)
+            For i As Integer = 0 To txtFID.Items.Count() - 1
+                txtFID.SetSelected(i, False)
             Next
 
         End If
