@@ -28,7 +28,7 @@ Public Class AppraisalRep
                     ' Quotes in the centre code are doubled so it stays inside the formula's
                     ' string literal. Dates go in as #yyyy-MM-dd# literals, and both ends of the
                     ' range are inclusive.
-                    rptDocument1.DataDefinition.RecordSelectionFormula = "{TimeTable.CentCode}= '" & Me.cmbCC.Text.Replace("'", "''") & "' and {TimeTable.Dates}>=#" & (Format(Date1.Value, "yyyy-MM-dd")) & "# and {TimeTable.Dates}<=#" & (Format(Date2.Value, "yyyy-MM-dd")) & "#"
+                    rptDocument1.DataDefinition.RecordSelectionFormula = "{TimeTable.CentCode}= '" & Me.cmbCC.Text.Replace("'", "''") & "' and {TimeTable.Dates}>=#" & Format(Date1.Value, "yyyy-MM-dd") & "# and {TimeTable.Dates}<=#" & Format(Date2.Value, "yyyy-MM-dd") & "#"
                     subObj1 = CType(sec1, SubreportObject)
                     secReportSource1 = subObj1.OpenSubreport(subObj1.SubreportName)
                     CRViewer1.DisplayToolbar = True

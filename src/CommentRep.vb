@@ -223,7 +223,7 @@ Public Class CommentRep
                 ' The file name is faculty_batch.pdf in the temp folder. Centre and phase are not
                 ' part of it, so another phase for the same faculty and batch writes to the same
                 ' path.
-                Dim pdfPath As Object = fn & cmbFID.Text.ToString & "_" & cmbBC.Text.ToString & ".pdf"
+                Dim pdfPath As String = fn & cmbFID.Text & "_" & cmbBC.Text & ".pdf"
                 diskOpts.DiskFileName = pdfPath
 
                 Dim def As ExportOptions = rptDoc.ExportOptions
@@ -238,7 +238,7 @@ Public Class CommentRep
 
                 ' Starting a process on the PDF path opens it in whatever program Windows
                 ' associates with .pdf.
-                Dim objProcess As Object = New System.Diagnostics.Process()
+                Dim objProcess As New System.Diagnostics.Process()
                 objProcess.StartInfo.FileName = pdfPath
                 objProcess.StartInfo.CreateNoWindow = True
                 objProcess.Start()

@@ -104,7 +104,7 @@ Public Class OnlineFeedback
         command.Parameters.AddWithValue(name, value)
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OnlineFeedback_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Populate Template in the combobox
         Dim conn As New SqlClient.SqlConnection()
@@ -113,7 +113,7 @@ Public Class OnlineFeedback
         Dim sqlString1 As String
 
         sqlString1 = "Select distinct TempName from TemplateQ  where TempName IS NOT NULL"
-        Dim cmd As Object = New SqlClient.SqlCommand(sqlString1, conn)
+        Dim cmd As New SqlClient.SqlCommand(sqlString1, conn)
         Dim reader As SqlDataReader
 
 
@@ -262,7 +262,7 @@ Public Class OnlineFeedback
     Public Sub SendSMS(ByVal sname As String, ByVal Mobno As String)
         Try
 
-            Dim Message, Mobile As Object
+            Dim Message, Mobile As String
             Message = "Dear " + sname + "," + txtSMS.Text
             Mobile = Mobno
         Catch ex As Exception
@@ -343,7 +343,7 @@ Public Class OnlineFeedback
             cnt1 = 0
             Dim sqcon As New SqlClient.SqlConnection
             Dim cdtscon As New SqlClient.SqlConnection
-            Dim Fpath As Array
+            Dim Fpath As String()
             Dim fname As String
             Dim fcp1 As Integer
             Fpath = Split(txtFile.Text, "\")
@@ -371,7 +371,7 @@ Public Class OnlineFeedback
                 Exit Sub
             End Try
             Dim ds1 As New DataSet
-            Dim rowNo As Object = 0
+            Dim rowNo As Integer = 0
 
             If UCase(Dset.Tables(0).Columns(0).ColumnName) <> "ENO" Then
                 MessageBox.Show(" 1st Column Name should be ENO.")
@@ -387,9 +387,9 @@ Public Class OnlineFeedback
             End If
             Rows = Dset.Tables(0).Rows.Count
 
-            Dim msgbx As Object
+            Dim msgbx As String
             msgbx = "Do you have " & Rows & " records in your Excel sheet?. If the number shown is greater than the number of records you are intended to have. Please open the sheet, delete the unwanted rows and columns and then retry."
-            Dim msx As Object = MsgBox(msgbx, MsgBoxStyle.YesNo)
+            Dim msx As MsgBoxResult = MsgBox(msgbx, MsgBoxStyle.YesNo)
 
 
             If msx = Microsoft.VisualBasic.MsgBoxResult.Yes Then
@@ -453,7 +453,7 @@ Public Class OnlineFeedback
 
                     cdtscon.ConnectionString = connString1
                     sqlText = "select distinct batchcode from BatchAssociation where eno=@eno and EndDate IS NULL and batchcode is not null"
-                    Dim cdtscmd As Object = New SqlClient.SqlCommand(sqlText, cdtscon)
+                    Dim cdtscmd As New SqlClient.SqlCommand(sqlText, cdtscon)
                     AddParam(cdtscmd, "@eno", Eno)
                     Dim cdtsrdr As SqlClient.SqlDataReader
                     cdtscon.Open()
@@ -469,7 +469,7 @@ Public Class OnlineFeedback
 
                     cnsp.ConnectionString = connString1
                     sqlText = "select distinct sid from enrollments where enrollmentno=@eno"
-                    Dim mspscmd As Object = New SqlClient.SqlCommand(sqlText, cnsp)
+                    Dim mspscmd As New SqlClient.SqlCommand(sqlText, cnsp)
                     AddParam(mspscmd, "@eno", Eno)
                     Dim msprdr As SqlClient.SqlDataReader
                     cnsp.Open()
@@ -477,7 +477,7 @@ Public Class OnlineFeedback
                     While msprdr.Read
                         mspsecon.ConnectionString = connString1
                         sqlText = "select candidatemailid, CandidateName,fathermail,mothermail,candidatemobile,fathermobile,mothermobile from studentid where studid=@sid"
-                        Dim mspsecmd As Object = New SqlClient.SqlCommand(sqlText, mspsecon)
+                        Dim mspsecmd As New SqlClient.SqlCommand(sqlText, mspsecon)
                         AddParam(mspsecmd, "@sid", msprdr(0).ToString)
                         Dim msperdr As SqlClient.SqlDataReader
                         mspsecon.Open()
@@ -516,7 +516,7 @@ Public Class OnlineFeedback
 
                                 con1.ConnectionString = connString
                                 sqlText = "select max(passcode) AS PC from FbValidat where  eno=@eno"
-                                Dim cmd1 As Object = New SqlClient.SqlCommand(sqlText, con1)
+                                Dim cmd1 As New SqlClient.SqlCommand(sqlText, con1)
                                 AddParam(cmd1, "@eno", Eno)
                                 Dim reader1 As SqlDataReader
 
@@ -715,7 +715,7 @@ Public Class OnlineFeedback
                     EnrNo = itemChecked
                     cnsp.ConnectionString = connString1
                     sqlText = "select distinct sid from enrollments where enrollmentno=@eno"
-                    Dim mspcmd As Object = New SqlClient.SqlCommand(sqlText, cnsp)
+                    Dim mspcmd As New SqlClient.SqlCommand(sqlText, cnsp)
                     AddParam(mspcmd, "@eno", EnrNo)
                     Dim msdpr As SqlClient.SqlDataReader
                     cnsp.Open()
@@ -723,7 +723,7 @@ Public Class OnlineFeedback
                     While msdpr.Read
                         mspsecon.ConnectionString = connString1
                         sqlText = "select candidatemailid, CandidateName,fathermail,mothermail,candidatemobile,fathermobile,mothermobile from studentid where studid=@sid"
-                        Dim candsidcmd As Object = New SqlClient.SqlCommand(sqlText, mspsecon)
+                        Dim candsidcmd As New SqlClient.SqlCommand(sqlText, mspsecon)
                         AddParam(candsidcmd, "@sid", msdpr(0).ToString)
                         Dim candsidas As SqlClient.SqlDataReader
                         mspsecon.Open()
@@ -802,7 +802,7 @@ Public Class OnlineFeedback
 
                                 con1.ConnectionString = connString
                                 sqlText = "select max(passcode) AS PC from FbValidat where  eno=@eno"
-                                Dim cmd1 As Object = New SqlClient.SqlCommand(sqlText, con1)
+                                Dim cmd1 As New SqlClient.SqlCommand(sqlText, con1)
                                 AddParam(cmd1, "@eno", EnrNo)
                                 Dim reader1 As SqlDataReader
 
@@ -958,7 +958,7 @@ Public Class OnlineFeedback
 
                     sqlText = "select count(distinct eno) from BatchAssociation where BatchCode=@bc"
 
-                    Dim mspcmd1 As Object = New SqlClient.SqlCommand(sqlText, cnsp1)
+                    Dim mspcmd1 As New SqlClient.SqlCommand(sqlText, cnsp1)
                     AddParam(mspcmd1, "@bc", BC)
                     Dim msdpr1 As SqlClient.SqlDataReader
                     cnsp1.Open()
@@ -979,7 +979,7 @@ Public Class OnlineFeedback
 
                     cnsp.ConnectionString = connString1
                     sqlText = "select distinct eno from BatchAssociation where BatchCode=@bc order by eno desc"
-                    Dim mspcmd As Object = New SqlClient.SqlCommand(sqlText, cnsp)
+                    Dim mspcmd As New SqlClient.SqlCommand(sqlText, cnsp)
                     AddParam(mspcmd, "@bc", BC)
                     Dim msdpr As SqlClient.SqlDataReader
                     cnsp.Open()
@@ -989,7 +989,7 @@ Public Class OnlineFeedback
                         mspsecon.ConnectionString = connString1
                         Dim mspsesel As String
                         mspsesel = "select distinct sid from enrollments where enrollmentno=@eno"
-                        Dim mspsecmd As Object = New SqlClient.SqlCommand(mspsesel, mspsecon)
+                        Dim mspsecmd As New SqlClient.SqlCommand(mspsesel, mspsecon)
                         AddParam(mspsecmd, "@eno", EnrNo)
                         Dim msperdr As SqlClient.SqlDataReader
                         mspsecon.Open()
@@ -999,7 +999,7 @@ Public Class OnlineFeedback
 
                             Dim sidsel As String
                             sidsel = "select candidatemailid, CandidateName,fathermail,mothermail,candidatemobile,fathermobile,mothermobile from studentid where studid=@sid"
-                            Dim candsidcmd As Object = New SqlClient.SqlCommand(sidsel, candncnsp)
+                            Dim candsidcmd As New SqlClient.SqlCommand(sidsel, candncnsp)
                             AddParam(candsidcmd, "@sid", msperdr(0).ToString)
                             Dim candsidas As SqlClient.SqlDataReader
                             candncnsp.Open()
@@ -1068,7 +1068,7 @@ Public Class OnlineFeedback
 
                                         con1.ConnectionString = connString
                                         sqlText = "select max(passcode) AS PC from FbValidat where  eno=@eno"
-                                        Dim cmd1 As Object = New SqlClient.SqlCommand(sqlText, con1)
+                                        Dim cmd1 As New SqlClient.SqlCommand(sqlText, con1)
                                         AddParam(cmd1, "@eno", EnrNo)
                                         Dim reader1 As SqlDataReader
 

@@ -81,7 +81,7 @@ Public Class ScanImages
             ' (ActionNotTakenFileUnavailable) leads to MakeDirectory, and any other failure, with a
             ' reply or without one (no connection), is passed over.
             Dim sDirectoryAddress As String = "ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/"
-            Dim serverRequest1 As Object = CType(WebRequest.Create(sDirectoryAddress), FtpWebRequest)
+            Dim serverRequest1 As FtpWebRequest = CType(WebRequest.Create(sDirectoryAddress), FtpWebRequest)
             serverRequest1.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
             serverRequest1.Method = "NLST"
             Try
@@ -115,7 +115,7 @@ Public Class ScanImages
             ' The folder name is batch code, underscore, phase; for example centre 101, batch B7
             ' and phase 2 give .../101/B7_2/.
             Dim sDirectoryAddress1 As String = "ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/"
-            Dim serverRequest As Object = CType(WebRequest.Create(sDirectoryAddress1), FtpWebRequest)
+            Dim serverRequest As FtpWebRequest = CType(WebRequest.Create(sDirectoryAddress1), FtpWebRequest)
             serverRequest.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
             serverRequest.Method = "NLST"
             Try
@@ -151,37 +151,36 @@ Public Class ScanImages
                     ' loop.
                     My.Computer.FileSystem.CurrentDirectory = sfoldernme
                     ' Only files directly in the folder are listed; subfolders are not uploaded.
-                    For Each foundFiles As String In My.Computer.FileSystem.GetFiles(My.Computer.FileSystem.CurrentDirectory)
-                        Dim sfile As String = foundFiles
-                        Dim SFile1 As Object = sfile
+                    For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Computer.FileSystem.CurrentDirectory)
+                        Dim fileName As String = foundFile
 
                         ' Each pass strips the text up to and including the first path separator
                         ' ("\" on Windows, "/" under Mono on Linux), so C:\scans\a.jpg becomes a.jpg.
-                        While InStr(SFile1, Path.DirectorySeparatorChar) > 0
-                            SFile1 = Replace(SFile1, SFile1.Substring(0, InStr(SFile1, Path.DirectorySeparatorChar)), "", 1, 1)
+                        While InStr(fileName, Path.DirectorySeparatorChar) > 0
+                            fileName = Replace(fileName, fileName.Substring(0, InStr(fileName, Path.DirectorySeparatorChar)), "", 1, 1)
                         End While
-                        Dim ftpReq As FtpWebRequest = CType(WebRequest.Create("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/" & SFile1), FtpWebRequest)
+                        Dim ftpReq As FtpWebRequest = CType(WebRequest.Create("ftp://ftp.scans.example/Uploads/ScanImages/" + cmbCC.Text + "/" + txtBC.Text + "_" + txtPh.Text + "/" & fileName), FtpWebRequest)
                         ftpReq.Credentials = New NetworkCredential(modGlob.AppSettings("FtpUser"), modGlob.AppSettings("FtpPassword"))
                         ftpReq.Method = WebRequestMethods.Ftp.UploadFile
                         ' The whole file is held in memory before sending.
-                        Dim bytes() As Byte = System.IO.File.ReadAllBytes(foundFiles)
+                        Dim bytes() As Byte = System.IO.File.ReadAllBytes(foundFile)
                         Dim requestStream As Stream = ftpReq.GetRequestStream()
                         ' The count is the size in MiB rounded to the nearest whole number. Under
                         ' 0.5 MiB it is 0 and the file goes in one write. A 2.6 MiB file gives 3
                         ' chunks of 1, 1 and 0.6 MiB, and a 1.4 MiB file gives 1 chunk holding all
                         ' of it. Sizes too large for Int16 throw and reach the outer Catch.
                         If Convert.ToInt16(bytes.Length / (1024 * 1024)) > 0 Then
-                            For int As Object = 0 To Convert.ToInt16(bytes.Length / (1024 * 1024)) - 1
+                            For chunk As Integer = 0 To Convert.ToInt16(bytes.Length / (1024 * 1024)) - 1
                                 ProgressBar1.Visible = True
                                 ProgressBar1.Minimum = 0
-                                ProgressBar1.Maximum = int + 100
-                                ProgressBar1.Step = +2
+                                ProgressBar1.Maximum = chunk + 100
+                                ProgressBar1.Step = 2
                                 ' The last chunk always writes everything from its offset to the
                                 ' end, so rounding in either direction still sends every byte.
-                                If int = Convert.ToInt16(bytes.Length / (1024 * 1024)) - 1 Then
-                                    requestStream.Write(bytes, int * 1024 * 1024, bytes.Length - (int * 1024 * 1024))
+                                If chunk = Convert.ToInt16(bytes.Length / (1024 * 1024)) - 1 Then
+                                    requestStream.Write(bytes, chunk * 1024 * 1024, bytes.Length - (chunk * 1024 * 1024))
                                 Else
-                                    requestStream.Write(bytes, int * 1024 * 1024, 1024 * 1024)
+                                    requestStream.Write(bytes, chunk * 1024 * 1024, 1024 * 1024)
                                 End If
                                 ProgressBar1.PerformStep()
                             Next
@@ -194,7 +193,7 @@ Public Class ScanImages
                             ProgressBar1.Visible = True
                             ProgressBar1.Minimum = 0
                             ProgressBar1.Maximum = 100
-                            ProgressBar1.Step = +1
+                            ProgressBar1.Step = 1
                             requestStream.Write(bytes, 0, bytes.Length)
                             Iscomplete = True
                             requestStream.Close()
