@@ -6,11 +6,11 @@ Public Class AppraisalRep
     Private Sub cmdReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReport.Click
         Dim sec1 As ReportObject
         Dim secReportSource1 As ReportDocument
-        Dim obj As Integer
+        Dim allowed As Integer
 
         ' Only a result of 1 builds a report. Any other value leaves the viewer unchanged.
-        obj = CentreChecking(cmbCC.Text)
-        If obj = 1 Then
+        allowed = CentreChecking(cmbCC.Text)
+        If allowed = 1 Then
             Dim rptDocument1 As New CrystalReport13
             Dim subObj1 As SubreportObject
             secReportSource1 = New CrystalDecisions.CrystalReports.Engine.ReportDocument()

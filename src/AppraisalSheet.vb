@@ -12,14 +12,14 @@ Public Class AppraisalSheet
     Dim Report11 As New CrystalReport11
     Dim n As Integer
     Private Sub cmdReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReport.Click
-        Dim au As Integer
+        Dim allowed As Integer
         ' Reports are built only when CentreChecking returns 1. Any other value leaves all six
         ' viewers as they were and shows no message.
-        au = CentreChecking(cmbCC.Text)
-        If au = 1 Then
+        allowed = CentreChecking(cmbCC.Text)
+        If allowed = 1 Then
             If cmbCC.Text <> "" Then
-                Dim TestQpSendingConnection As New SqlClient.SqlConnection
-                TestQpSendingConnection.ConnectionString = modGlob.ConnectionStrings("AppraisalSheet").ConnectionString
+                Dim connection As New SqlClient.SqlConnection
+                connection.ConnectionString = modGlob.ConnectionStrings("AppraisalSheet").ConnectionString
 
                 ' The connection is set before RefreshReport so each report reads from this server
                 ' rather than the one stored in the report file.
@@ -68,7 +68,7 @@ Public Class AppraisalSheet
                 CRViewer6.ReportSource = Report11
                 CRViewer6.RefreshReport()
                 CRViewer6.Show()
-                TestQpSendingConnection.Close()
+                connection.Close()
             Else
                 MsgBox("Please select your centre code")
             End If
@@ -82,10 +82,10 @@ Public Class AppraisalSheet
         If Mainfrm.txtCC.Text <> "" Then
             If Mainfrm.txtCC.Text <> "*" Then
                 Dim strArray As String()
-                Dim due As String = Mainfrm.txtCC.Text
+                Dim codes As String = Mainfrm.txtCC.Text
                 ' Entries are not trimmed, so "A, B" adds " B", and a trailing comma adds a blank
                 ' item.
-                strArray = due.Split(","c)
+                strArray = codes.Split(","c)
 
 
                 Dim i As Integer
@@ -94,21 +94,21 @@ Public Class AppraisalSheet
 
                 Next
             Else
-                Dim TestQpSendingConnection As New SqlClient.SqlConnection
-                TestQpSendingConnection.ConnectionString = modGlob.Conn1
+                Dim connection As New SqlClient.SqlConnection
+                connection.ConnectionString = modGlob.Conn1
                 Dim SQLstring As String
                 SQLstring = "select distinct studycentrecode from studycentres"
-                Dim TestQpSendingCommand As New SqlCommand(SQLstring, TestQpSendingConnection)
-                TestQpSendingConnection.Open()
-                Dim QpSendingReader As SqlDataReader
-                QpSendingReader = TestQpSendingCommand.ExecuteReader()
-                If QpSendingReader.HasRows Then
-                    While QpSendingReader.Read
-                        Me.cmbCC.Items.Add(QpSendingReader.Item(0).ToString.Trim)
+                Dim command As New SqlCommand(SQLstring, connection)
+                connection.Open()
+                Dim reader As SqlDataReader
+                reader = command.ExecuteReader()
+                If reader.HasRows Then
+                    While reader.Read
+                        Me.cmbCC.Items.Add(reader.Item(0).ToString.Trim)
 
                     End While
                 End If
-                TestQpSendingConnection.Close()
+                connection.Close()
             End If
         End If
 

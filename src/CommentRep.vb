@@ -18,10 +18,10 @@ Public Class CommentRep
         Dim sqlrd As SqlClient.SqlDataReader
         ' UNION removes duplicates across both tables, so a faculty ID present in both is listed
         ' once. The ORDER BY sorts the combined result.
-        Dim InsertComm As String = "select distinct FID from FBCOMMENTENTRY Where centcode=@cc " & _
+        Dim query As String = "select distinct FID from FBCOMMENTENTRY Where centcode=@cc " & _
                                                                                 "UNION " & _
                                     "select distinct FID from FeedBackSave where centcode=@cc order by FID asc"
-        sqlcmd = New SqlClient.SqlCommand(InsertComm, sqlconn)
+        sqlcmd = New SqlClient.SqlCommand(query, sqlconn)
         sqlcmd.Parameters.AddWithValue("@cc", cmbCC.Text)
         sqlconn.Open()
         sqlrd = sqlcmd.ExecuteReader
@@ -36,10 +36,10 @@ Public Class CommentRep
         sqlconn.ConnectionString = connString
         Dim sqlcmd As SqlClient.SqlCommand
         Dim sqlrd As SqlClient.SqlDataReader
-        Dim InsertComm As String = "select distinct batchcode from FBCOMMENTENTRY Where centcode=@cc AND FID=@fid " & _
+        Dim query As String = "select distinct batchcode from FBCOMMENTENTRY Where centcode=@cc AND FID=@fid " & _
                                                                                             "UNION " & _
                                     "select distinct batchcode from FeedBackSave where centcode=@cc AND FID=@fid order by BatchCode asc"
-        sqlcmd = New SqlClient.SqlCommand(InsertComm, sqlconn)
+        sqlcmd = New SqlClient.SqlCommand(query, sqlconn)
         sqlcmd.Parameters.AddWithValue("@cc", cmbCC.Text)
         sqlcmd.Parameters.AddWithValue("@fid", cmbFID.Text)
         sqlconn.Open()
@@ -57,10 +57,10 @@ Public Class CommentRep
         Dim sqlrd As SqlClient.SqlDataReader
         ' Phases come from both tables for the chosen centre, faculty and batch, without
         ' duplicates.
-        Dim InsertComm As String = "select distinct phase from FBCOMMENTENTRY Where centcode=@cc AND FID=@fid " & _
+        Dim query As String = "select distinct phase from FBCOMMENTENTRY Where centcode=@cc AND FID=@fid " & _
             "AND Batchcode=@bc UNION select distinct phase from FeedBackSave where centcode=@cc AND FID=@fid AND Batchcode=@bc order by Phase asc"
 
-        sqlcmd = New SqlClient.SqlCommand(InsertComm, sqlconn)
+        sqlcmd = New SqlClient.SqlCommand(query, sqlconn)
         sqlcmd.Parameters.AddWithValue("@cc", cmbCC.Text)
         sqlcmd.Parameters.AddWithValue("@fid", cmbFID.Text)
         sqlcmd.Parameters.AddWithValue("@bc", cmbBC.Text)
@@ -286,13 +286,13 @@ Public Class CommentRep
         If Mainfrm.txtCC.Text <> "" Then
            
             If Mainfrm.txtCC.Text <> "*" Then
-                Dim strfid As String = Mainfrm.txtCC.Text
-                Dim splitFID() As String
+                Dim codes As String = Mainfrm.txtCC.Text
+                Dim splitCC() As String
                 ' Split keeps any spaces around the commas, whereas codes read from the database
                 ' are trimmed.
-                splitFID = strfid.Split(",")
-                For i = 0 To UBound(splitFID)
-                    cmbCC.Items.Add(splitFID(i))
+                splitCC = codes.Split(",")
+                For i = 0 To UBound(splitCC)
+                    cmbCC.Items.Add(splitCC(i))
                 Next
             Else
                 Dim sqlconn As New SqlClient.SqlConnection

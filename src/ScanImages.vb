@@ -13,15 +13,15 @@ Public Class ScanImages
     Dim obj As SqlCommand
 
     Private Sub Scan_Images_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim CCArray As String
+        Dim codes As String
         Dim CCvalues() As String
         Dim CCValInt As Integer
         ' The centre list comes from Mainfrm.txtCC as comma-separated codes. "*" loads every code
         ' from studycentres, and an empty value leaves the list empty.
         If Mainfrm.txtCC.Text <> "" Then
             If Mainfrm.txtCC.Text <> "*" Then
-                CCArray = Mainfrm.txtCC.Text
-                CCvalues = CCArray.Split(",")
+                codes = Mainfrm.txtCC.Text
+                CCvalues = codes.Split(",")
                 For CCValInt = 0 To UBound(CCvalues)
                     cmbCC.Items.Add(CCvalues(CCValInt))
                 Next
@@ -70,10 +70,10 @@ Public Class ScanImages
 
     Private Sub cmdImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImport.Click
         Dim Iscomplete As Boolean = False
-        Dim F As Integer
+        Dim allowed As Integer
         ' Only a result of 1 continues; any other value ends the click without a message.
-        F = CentreChecking(cmbCC.Text)
-        If F = 1 Then
+        allowed = CentreChecking(cmbCC.Text)
+        If allowed = 1 Then
         If cmbCC.Text <> "" And txtTemp.Text <> "" And txtBC.Text <> "" And txtPh.Text <> "" Then
             Dim ftpRequest As FtpWebRequest = Nothing
             Dim ftpStream As Stream = Nothing
@@ -262,21 +262,21 @@ Public Class ScanImages
     ''' </summary>
     Private Sub cmbCC_LostFocus1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCC.LostFocus
         If cmbCC.Text <> "" Then
-            Dim ConYear As New SqlConnection
-            ConYear.ConnectionString = Conn
+            Dim connection As New SqlConnection
+            connection.ConnectionString = Conn
             Dim obj As SqlCommand
             Dim rsl As SqlDataReader
             Dim strsql As String
             strsql = "select distinct TempName from templateOpt order by TempName asc"
-            obj = New SqlCommand(strsql, ConYear)
+            obj = New SqlCommand(strsql, connection)
 
-            ConYear.Open()
+            connection.Open()
             rsl = obj.ExecuteReader()
             While rsl.Read
                 txtTemp.Items.Add(rsl(0))
             End While
 
-            ConYear.Close()
+            connection.Close()
         End If
     End Sub
 
@@ -290,24 +290,24 @@ Public Class ScanImages
     Private Sub txtTemp_LostFocus1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTemp.LostFocus
         If cmbCC.Text <> "" Then
             If txtTemp.Text <> "" Then
-                Dim ConYear As New SqlConnection
-                ConYear.ConnectionString = Conn
+                Dim connection As New SqlConnection
+                connection.ConnectionString = Conn
                 Dim obj As SqlCommand
                 Dim rsl As SqlDataReader
                 Dim strsql As String
                 ' Only open batches (no end date) with a non-empty code for the selected centre
                 ' are offered.
                 strsql = "select distinct BatchCode from BatchAssociation where cstudy=@cstudy AND enddate is null and batchcode IS NOT NULL and BatchCode<>'' order by batchcode asc"
-                obj = New SqlCommand(strsql, ConYear)
+                obj = New SqlCommand(strsql, connection)
                 obj.Parameters.AddWithValue("@cstudy", cmbCC.Text)
 
-                ConYear.Open()
+                connection.Open()
                 rsl = obj.ExecuteReader()
                 While rsl.Read
                     txtBC.Items.Add(rsl(0))
                 End While
 
-                ConYear.Close()
+                connection.Close()
             Else
                 ' Focus goes back to the empty box, so the user cannot leave the template box
                 ' until both centre and template are filled.
