@@ -260,7 +260,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             con.Close()
             cmd.Dispose()
@@ -285,7 +285,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             con.Close()
             cmd.Dispose()
@@ -310,7 +310,7 @@ Public Class AppraisalReportRevised
 
 
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             con.Close()
             cmd.Dispose()
@@ -510,7 +510,7 @@ Public Class AppraisalReportRevised
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Parameters.AddWithValue("@Startdate", Format(Date1.Value, "yyyy-MM-dd"))
         cmd.Parameters.AddWithValue("@Enddate", Format(Date2.Value, "yyyy-MM-dd"))
-        cmd.Parameters.AddWithValue("@CentCode", CentC.ToString)
+        cmd.Parameters.AddWithValue("@CentCode", CentC)
 
         Try
             con.Open()
@@ -519,7 +519,7 @@ Public Class AppraisalReportRevised
             MsgBox("Successfully Refreshed")
 
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             con.Close()
             cmd.Dispose()

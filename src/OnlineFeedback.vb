@@ -409,10 +409,10 @@ Public Class OnlineFeedback
                     If Not IsDBNull(Dset.Tables(0).Rows(rowNo).Item(0)) Then
                         Eno = Dset.Tables(0).Rows(rowNo).Item(0)
 
-                        If txtCC.Text.ToString <> "" Then
-                            CC = txtCC.Text.ToString
+                        If txtCC.Text <> "" Then
+                            CC = txtCC.Text
                         Else
-                            CC = Eno.ToString.Substring(4, 2)
+                            CC = Eno.Substring(4, 2)
                         End If
 
                     Else
@@ -768,11 +768,11 @@ Public Class OnlineFeedback
                                     Next
                                 End If
 
-                                If txtCC.Text.ToString <> "" Then
-                                    CC = txtCC.Text.ToString
+                                If txtCC.Text <> "" Then
+                                    CC = txtCC.Text
                                 Else
                                     If EnrNo <> "" Then
-                                        CC = EnrNo.ToString.Substring(4, 2)
+                                        CC = EnrNo.Substring(4, 2)
                                     Else
                                         CC = ""
                                     End If

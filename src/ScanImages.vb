@@ -233,7 +233,7 @@ Public Class ScanImages
                         MsgBox("Sorry, Unable to Import your file.")
                     End If
                 Catch ex As Exception
-                    MsgBox("Exc-4" + ex.Message.ToString)
+                    MsgBox("Exc-4" + ex.Message)
                 End Try
             Else
                 MsgBox("Sorry, You have cancelled the process.")
