@@ -1,4 +1,4 @@
-''' <summary>Job 4: Online Feedback, its lists, the search and the send.</summary>
+''' <summary>Online Feedback, its lists, the search and the send.</summary>
 <Collection("Forms")>
 Public Class OnlineFeedbackTests
     Private Const MailBox = "/var/tmp/feedback/mail/new"

@@ -1,4 +1,4 @@
-''' <summary>Job 6 to 10: the five report screens, through the Crystal Reports stand-in.</summary>
+''' <summary>The five report screens, through the Crystal Reports stand-in.</summary>
 <Collection("Forms")>
 Public Class ReportTests
     Private ReadOnly first As New Date(2026, 1, 1)

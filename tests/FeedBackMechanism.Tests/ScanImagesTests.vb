@@ -1,4 +1,4 @@
-''' <summary>Job 5: Scan Images, its lists and the FTP import.</summary>
+''' <summary>Scan Images, its lists and the FTP import.</summary>
 <Collection("Forms")>
 Public Class ScanImagesTests
     Private Const FtpRoot = "/var/tmp/feedback/ftp/Uploads/ScanImages"

@@ -1,4 +1,4 @@
-''' <summary>Job 1 to 3: the login, the main form and the centre check.</summary>
+''' <summary>The login, the main form and the centre check.</summary>
 <Collection("Forms")>
 Public Class StartTests
 
