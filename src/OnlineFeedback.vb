@@ -309,7 +309,6 @@ Public Class OnlineFeedback
         Dim Dset As New DataSet
         Dim myConnection As OleDbConnection
         Dim adapter As OleDbDataAdapter
-        Dim objCommandBuilder1 As OleDbCommandBuilder
         Dim objCmd As OleDbCommand
 
         Dim Eno As String

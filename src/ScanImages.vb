@@ -146,10 +146,10 @@ Public Class ScanImages
             ' leaves them in place.
             If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Try
-                    Dim sfoldernme As String = FolderBrowserDialog1.SelectedPath
+                    Dim folderName As String = FolderBrowserDialog1.SelectedPath
                     ' This changes the working directory for the whole process, not just this
                     ' loop.
-                    My.Computer.FileSystem.CurrentDirectory = sfoldernme
+                    My.Computer.FileSystem.CurrentDirectory = folderName
                     ' Only files directly in the folder are listed; subfolders are not uploaded.
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Computer.FileSystem.CurrentDirectory)
                         Dim fileName As String = foundFile
